@@ -1,0 +1,237 @@
+Imports Finisar.SQLite
+''' <summary>
+''' Lists active quiz entries from the local database and exports them to a new spreadsheet and a
+''' CSV file.
+''' </summary>
+Public Class inport_export
+    '-- Variable region -------------------------------------------------------------------------
+    Dim conn As New SQLiteConnection("Version=3;Data Source=bakates_guide.db;New=False;Compress=True;")
+    ''' <summary>
+    ''' Shared by the grid and the export, and refilled with idset entries on each reload.
+    ''' </summary>
+    Dim aryExport As New ArrayList
+    Private _userid As String
+    Private excel As BindExcel = New BindExcel
+    ''' <summary>
+    ''' Kept as fields so the Disposed handler can quit the spreadsheet application and release
+    ''' these objects.
+    ''' </summary>
+    Dim objApp As Object = Nothing
+    Dim objBook As Object = Nothing
+    Dim objBooks As Object = Nothing
+    Dim objSheets As Object = Nothing
+    Dim objSheet As Object = Nothing
+    '-- Property region -------------------------------------------------------------------------
+    Public Property Userid() As String
+        Get
+            Return _userid
+        End Get
+        Set(ByVal Value As String)
+            _userid = Value
+        End Set
+    End Property
+
+    '-- Events ----------------------------------------------------------------------------------
+    Private Sub btnExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExport.Click
+        ' Disabled during the export so the buttons and checkboxes can't start a reload or a
+        ' second export partway through.
+        Me.Enabled = False
+        Dim aryCsv(aryExport.Count) As idset
+        Dim row As Integer = 0
+        Dim ary As New ArrayList
+        Dim line As String
+
+        '-----------------------------------------------------
+        ' EXCEL起動
+        '-----------------------------------------------------
+        objApp = excel.GetExcelApp()
+        ' Each object comes from the one before it: application, workbooks, new workbook, sheets,
+        ' then sheet 1.
+        objBooks = excel.GetWorkbooks(objApp)
+        objBook = excel.NewExcelFile(objBooks)
+        objSheets = excel.GetWorkSheets(objBook)
+        objSheet = excel.GetSheet(objSheets, 1)
+        '-----------------------------------------------------
+        ' プログレスバー/件数範囲設定
+        '-----------------------------------------------------
+        prgProgress.Maximum = aryExport.Count
+        ' Headers go at position 1 and entries at row + 2, so the first entry (row 0) lands at 2,
+        ' just below them.
+        excel.WriteCellValue(objSheet, 1, row + 1, "ID")
+        excel.WriteCellValue(objSheet, 2, row + 1, "PrintSeq")
+        excel.WriteCellValue(objSheet, 3, row + 1, "Type")
+        excel.WriteCellValue(objSheet, 4, row + 1, "Rank")
+        excel.WriteCellValue(objSheet, 5, row + 1, "Body")
+        excel.WriteCellValue(objSheet, 6, row + 1, "Kana")
+        excel.WriteCellValue(objSheet, 7, row + 1, "Answer")
+        For Each id As idset In aryExport
+            line = ""
+            '-----------------------------------------------------
+            ' EXCEL書き込み
+            '-----------------------------------------------------
+            excel.WriteCellValue(objSheet, 1, row + 2, id.ID)
+            excel.WriteCellValue(objSheet, 2, row + 2, id.PrintSeq)
+            excel.WriteCellValue(objSheet, 3, row + 2, id.Type)
+            excel.WriteCellValue(objSheet, 4, row + 2, id.Rank)
+            excel.WriteCellValue(objSheet, 5, row + 2, id.Body)
+            excel.WriteCellValue(objSheet, 6, row + 2, id.Kana)
+            excel.WriteCellValue(objSheet, 7, row + 2, id.Answer)
+
+            '-----------------------------------------------------
+            ' CSV作成
+            '-----------------------------------------------------
+            prgProgress.Value = row
+            SolmeTix.Common.Subroutine.Wait(1)
+            ' The CSV columns are Type, Rank, Body, Kana and Answer, and only Type is unquoted; ID
+            ' and PrintSeq appear only in the spreadsheet.
+            line = id.Type & ",""" & id.Rank & """,""" & id.Body & """,""" & id.Kana & """,""" & id.Answer & """"
+            ary.Add(line)
+            row += 1
+        Next
+        ' Shown only after every cell has been written.
+        excel.ShowExcelFile(objApp)
+        Me.Enabled = True
+        prgProgress.Value = 0
+        ' Written to a relative path and replaces any earlier file; lines are joined with no
+        ' trailing newline, and no entries give an empty file.
+        FileIO.FileSystem.WriteAllText("bakates_guide.csv", String.Join(vbNewLine, ary.ToArray(GetType(String))), False)
+    End Sub
+
+    Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
+
+    End Sub
+
+    '-- Functions -------------------------------------------------------------------------------
+    Private Sub Export()
+        Dim command As New SQLiteCommand
+
+        Try
+            command = conn.CreateCommand()
+            Dim sqlstr As String
+            sqlstr = ""
+            ' The WHERE conditions act as inner joins, so an entry appears only if its body,
+            ' reading and answer exist and all six rows have DELETE_FLAG 0. GROUP BY merges rows
+            ' with the same quiz, body, reading and answer.
+            sqlstr += "SELECT "
+            sqlstr += "  MASTER.QUIZ_ID "
+            sqlstr += " ,MASTER.PRINT_SEQ "
+            sqlstr += " ,BODY.BODY "
+            sqlstr += " ,KANA.KANA "
+            sqlstr += " ,ANSWER.ANSWER "
+            sqlstr += " ,TYPE.TYPE_NAME "
+            sqlstr += " ,RANK.RANK_NAME "
+            sqlstr += "FROM "
+            sqlstr += "  MASTER "
+            sqlstr += " ,BODY "
+            sqlstr += " ,KANA "
+            sqlstr += " ,TYPE "
+            sqlstr += " ,RANK "
+            sqlstr += " ,ANSWER "
+            sqlstr += "WHERE "
+            sqlstr += "      MASTER.DELETE_FLAG = 0 "
+            sqlstr += "  AND BODY.DELETE_FLAG = 0 "
+            sqlstr += "  AND KANA.DELETE_FLAG = 0 "
+            sqlstr += "  AND TYPE.DELETE_FLAG = 0 "
+            sqlstr += "  AND RANK.DELETE_FLAG = 0 "
+            sqlstr += "  AND ANSWER.DELETE_FLAG = 0 "
+            sqlstr += "  AND MASTER.QUIZ_ID = BODY.QUIZ_ID "
+            sqlstr += "  AND MASTER.QUIZ_ID = KANA.QUIZ_ID "
+            sqlstr += "  AND MASTER.QUIZ_ID = ANSWER.QUIZ_ID "
+            sqlstr += "  AND MASTER.TYPE_ID = TYPE.TYPE_ID "
+            sqlstr += "  AND MASTER.RANK_ID = RANK.RANK_ID "
+            sqlstr += "GROUP BY "
+            sqlstr += "  MASTER.QUIZ_ID "
+            sqlstr += " ,BODY.BODY "
+            sqlstr += " ,KANA.KANA "
+            sqlstr += " ,ANSWER.ANSWER "
+            sqlstr += "ORDER BY "
+            sqlstr += "  MASTER.TYPE_ID ASC "
+            sqlstr += " ,MASTER.RANK_ID ASC "
+            sqlstr += " ,BODY.BODY ASC "
+            command.CommandText = sqlstr
+            Dim reader As SQLiteDataReader = command.ExecuteReader()
+            '-----------------------------------------------------
+            ' List作成
+            '-----------------------------------------------------
+            aryExport.Clear()
+            While reader.Read()
+                Dim quizid As String
+                Dim body As String
+                Dim orig As String
+                Dim kana As String
+                Dim answer As String
+                Dim id As idset
+                '-- 処理 ----------------------------------------
+                quizid = reader("QUIZ_ID")
+                body = reader("BODY")
+                orig = reader("BODY")
+                kana = reader("KANA")
+                answer = reader("ANSWER")
+                '-- クイズ情報 ----------------------------------
+                id = New idset
+                id.ID = reader("QUIZ_ID")
+                id.PrintSeq = reader("PRINT_SEQ")
+                id.Body = reader("BODY")
+                id.Kana = reader("KANA")
+                id.Answer = reader("ANSWER")
+                id.Type = reader("TYPE_NAME")
+                id.Rank = reader("RANK_NAME")
+                aryExport.Add(id)
+            End While
+            reader.Close()
+
+        Catch ex As Exception
+            ' Failures are only logged to the console, and entries read before the failure stay in
+            ' the list.
+            Console.WriteLine(ex.StackTrace)
+        End Try
+    End Sub
+
+    Private Sub Import()
+
+
+    End Sub
+    '-- Sub -------------------------------------------------------------------------------------
+    Private Sub inport_export_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        ' Runs only if an export has started the application.
+        If IsNothing(objApp) = False Then
+            excel.QuitApp(objApp)
+            excel.ReleaseObject(objSheets)
+            excel.ReleaseObject(objBook)
+            excel.ReleaseObject(objBooks)
+            excel.ReleaseObject(objApp)
+        End If
+    End Sub
+
+    Private Sub inport_export_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Opened once for the life of the form; New=False means the database file in the working
+        ' directory must already exist.
+        conn.Open()
+        setList()
+    End Sub
+
+    Private Sub setList()
+        Call Export()
+        '-- Dataからlistへ
+        Dim row As Integer = 0
+        ' With no entries the upper bound is -1, which gives an empty array and an empty grid; the
+        ' typed array lets the grid take its columns from idset.
+        Dim ar(aryExport.Count - 1) As idset
+        For Each id As idset In aryExport
+            ar(row) = id
+            row += 1
+        Next
+        grdList.DataSource = ar
+    End Sub
+
+    ''' <summary>
+    ''' Toggling either box reruns the full query and rebinds the grid.
+    ''' </summary>
+    Private Sub chkSelf_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSelf.CheckedChanged
+        setList()
+    End Sub
+
+    Private Sub chkEveryone_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEveryone.CheckedChanged
+        setList()
+    End Sub
+End Class
