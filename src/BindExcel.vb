@@ -55,11 +55,8 @@ Public Class BindExcel
 
     ' エクセル起動
     Public Function GetExcelApp() As Object
-        'オブジェクト宣言
-        Dim objClassType As Type = Type.GetTypeFromProgID("Excel.Application")
-
         'オブジェクトの取得
-        Dim objApp As Object = Activator.CreateInstance(objClassType)
+        Dim objApp As Object = CreateObject("Excel.Application")
         ' Each call starts a separate instance that the caller owns and ends with QuitApp.
         Return objApp
     End Function
@@ -188,8 +185,9 @@ Public Class BindExcel
     End Function
     '★Object解放処理
     Public Sub ReleaseObject(ByVal obj As Object)
-        If obj IsNot Nothing Then
+        If obj IsNot Nothing AndAlso Marshal.IsComObject(obj) Then
             ' Drops the runtime wrapper's reference; the caller must not use obj afterwards.
+            ' Only COM objects have one.
             System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
         End If
     End Sub

@@ -1,4 +1,5 @@
 Imports Finisar.SQLite
+Imports System.Collections.Specialized
 ''' <summary>
 ''' Lists active quiz entries from the local database and exports them to a new spreadsheet and a
 ''' CSV file.
@@ -11,6 +12,8 @@ Public Class inport_export
     ''' </summary>
     Dim aryExport As New ArrayList
     Private _userid As String
+    Private hasRankList As NameValueCollection
+    Private hasTypeList As NameValueCollection
     Private excel As BindExcel = New BindExcel
     ''' <summary>
     ''' Kept as fields so the Disposed handler can quit the spreadsheet application and release
@@ -28,6 +31,23 @@ Public Class inport_export
         End Get
         Set(ByVal Value As String)
             _userid = Value
+        End Set
+    End Property
+
+    Public Property RankList() As NameValueCollection
+        Get
+            Return hasRankList
+        End Get
+        Set(ByVal Value As NameValueCollection)
+            hasRankList = Value
+        End Set
+    End Property
+    Public Property TypeList() As NameValueCollection
+        Get
+            Return hasTypeList
+        End Get
+        Set(ByVal Value As NameValueCollection)
+            hasTypeList = Value
         End Set
     End Property
 
@@ -98,7 +118,8 @@ Public Class inport_export
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
-
+        Import()
+        setList()
     End Sub
 
     '-- Functions -------------------------------------------------------------------------------
@@ -139,6 +160,12 @@ Public Class inport_export
             sqlstr += "  AND MASTER.QUIZ_ID = ANSWER.QUIZ_ID "
             sqlstr += "  AND MASTER.TYPE_ID = TYPE.TYPE_ID "
             sqlstr += "  AND MASTER.RANK_ID = RANK.RANK_ID "
+            ' Only one box ticked narrows the list to this user's questions or to the others'.
+            If chkSelf.Checked And Not chkEveryone.Checked Then
+                sqlstr += "  AND BODY.UPDATE_USER_ID = @USERID "
+            ElseIf chkEveryone.Checked And Not chkSelf.Checked Then
+                sqlstr += "  AND BODY.UPDATE_USER_ID <> @USERID "
+            End If
             sqlstr += "GROUP BY "
             sqlstr += "  MASTER.QUIZ_ID "
             sqlstr += " ,BODY.BODY "
@@ -149,6 +176,7 @@ Public Class inport_export
             sqlstr += " ,MASTER.RANK_ID ASC "
             sqlstr += " ,BODY.BODY ASC "
             command.CommandText = sqlstr
+            command.Parameters.AddWithValue("@USERID", Userid)
             Dim reader As SQLiteDataReader = command.ExecuteReader()
             '-----------------------------------------------------
             ' List作成
@@ -187,9 +215,41 @@ Public Class inport_export
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Adds each row of bakates_guide.csv (Type, Rank, Body, Kana, Answer, as the export writes them)
+    ''' as a new question, up to the first empty row; a row whose type or rank is not a live one is
+    ''' left out.
+    ''' </summary>
     Private Sub Import()
+        Dim app As Object = excel.GetExcelApp()
+        Dim books As Object = excel.GetWorkbooks(app)
+        Dim book As Object = excel.OpenExcelFile(books, FileIO.FileSystem.GetFileInfo("bakates_guide.csv").FullName)
+        Dim sheets As Object = excel.GetWorkSheets(book)
+        Dim sheet As Object = excel.GetSheet(sheets, 1)
+        Dim row As Integer = 1
 
+        While excel.GetCellValue(sheet, 1, row) <> ""
+            Dim q As New Quiz(TypeList, RankList)
+            q.Type = CInt(q.TypeName2TypeId(excel.GetCellValue(sheet, 1, row)))
+            q.Rank = CInt(q.RankName2RankId(excel.GetCellValue(sheet, 2, row)))
+            q.Body = excel.GetCellValue(sheet, 3, row)
+            q.Kana = excel.GetCellValue(sheet, 4, row)
+            q.Answer = excel.GetCellValue(sheet, 5, row)
+            If q.Type <> 0 And q.Rank <> 0 Then
+                Dim input As New edit_input
+                input.QuizData = q
+                input.Userid = Userid
+                input.saveQuiz()
+                input.Dispose()
+            End If
+            row += 1
+        End While
 
+        excel.QuitApp(app)
+        excel.ReleaseObject(sheets)
+        excel.ReleaseObject(book)
+        excel.ReleaseObject(books)
+        excel.ReleaseObject(app)
     End Sub
     '-- Sub -------------------------------------------------------------------------------------
     Private Sub inport_export_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed

@@ -178,7 +178,6 @@ Partial Class main
         '
         'InpExpTSMI
         '
-        Me.InpExpTSMI.Enabled = False
         Me.InpExpTSMI.Name = "InpExpTSMI"
         Me.InpExpTSMI.Size = New System.Drawing.Size(176, 22)
         Me.InpExpTSMI.Text = "問題データの読み書き"

@@ -211,7 +211,7 @@ Public Class main
     Private Sub searchAnswer()
 
         ' Builds the result page from TEMPORARY only. That table is refilled from the file
-        ' database only by chgMemoryDB, when the type or rank changes.
+        ' database by chgMemoryDB, when the type or rank changes and after the editor closes.
         Dim cmdMem As New SQLiteCommand
         Dim strSQL As String
 
@@ -362,10 +362,12 @@ Public Class main
         Me.frmEdit.RankList = hasRankList
         Me.frmEdit.Userid = userid
 
-        ' ShowDialog blocks until the editor closes. The redraw after it still reads TEMPORARY.
+        ' ShowDialog blocks until the editor closes. TEMPORARY is then refilled, so the redraw
+        ' shows what the editor changed.
         Me.frmEdit.ShowDialog()
 
         ' Display Search Result
+        chgMemoryDB()
         searchAnswer()
 
     End Sub
@@ -667,6 +669,8 @@ Public Class main
 
         Dim f As inport_export = New inport_export
         f.Userid = Me.userid
+        f.TypeList = hasTypeList
+        f.RankList = hasRankList
         f.ShowDialog()
         ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
         f.Dispose()

@@ -1,0 +1,128 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.Remoting.Messaging
+Imports System.Runtime.Remoting.Proxies
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs each test in a fresh working folder that holds its own copy of the database and Setting.xml,
+''' as the program finds them beside it.
+''' </summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Private ReadOnly _home As String = Environment.CurrentDirectory
+    Protected ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+
+    Protected Sub New()
+        Directory.CreateDirectory(Folder)
+        For Each name As String In {"bakates_guide.db", "Setting.xml"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), Path.Combine(Folder, name))
+        Next
+        Environment.CurrentDirectory = Folder
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        Environment.CurrentDirectory = _home
+        Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>Adds a live question to the copy of the database with plain SQL.</summary>
+    Protected Sub AddQuiz(ByVal id As Integer, ByVal typeId As Integer, ByVal rankId As Integer, ByVal body As String, ByVal kana As String, ByVal answer As String, Optional ByVal user As String = "someone")
+        Dim conn As New Finisar.SQLite.SQLiteConnection("Data Source=bakates_guide.db;New=False")
+        conn.Open()
+        For Each sql As String In {"INSERT INTO MASTER VALUES (@ID, @TYPE, @RANK, @ID, 0)",
+                                   "INSERT INTO BODY VALUES (@ID, @BODY, '2026-01-01', '2026-01-01', @USER, 0)",
+                                   "INSERT INTO KANA VALUES (@ID, @KANA, 0)", "INSERT INTO ANSWER VALUES (@ID, @ANSWER, 0)"}
+            Dim cmd = conn.CreateCommand()
+            cmd.CommandText = sql
+            cmd.Parameters.AddWithValue("@ID", id)
+            cmd.Parameters.AddWithValue("@TYPE", typeId)
+            cmd.Parameters.AddWithValue("@RANK", rankId)
+            cmd.Parameters.AddWithValue("@BODY", body)
+            cmd.Parameters.AddWithValue("@KANA", kana)
+            cmd.Parameters.AddWithValue("@ANSWER", answer)
+            cmd.Parameters.AddWithValue("@USER", user)
+            cmd.ExecuteNonQuery()
+        Next
+        conn.Close()
+    End Sub
+
+    ''' <summary>Reads one column of a query on the given connection of the program.</summary>
+    Protected Shared Function Query(ByVal conn As Object, ByVal sql As String) As List(Of String)
+        Dim result As New List(Of String)
+        Dim cmd = conn.CreateCommand()
+        cmd.CommandText = sql
+        Dim reader = cmd.ExecuteReader()
+        While reader.Read()
+            result.Add(CStr(reader(0)))
+        End While
+        reader.Close()
+        Return result
+    End Function
+
+    Protected Shared Function Field(ByVal obj As Object, ByVal name As String) As Object
+        Return obj.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj)
+    End Function
+
+    ''' <summary>Calls a protected or private method, such as a control's OnKeyDown.</summary>
+    Protected Shared Sub Raise(ByVal obj As Object, ByVal method As String, ByVal arg As Object)
+        obj.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(obj, {arg})
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal window of type T (a dialog or a message box) from inside its modal loop.
+    ''' </summary>
+    Protected Shared Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim shown = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                   If shown IsNot Nothing Then
+                                       timer.Stop()
+                                       answer(shown)
+                                   End If
+                               End Sub
+        timer.Start()
+    End Sub
+End Class
+
+''' <summary>
+''' WebBrowser has no engine under Mono and drops what is set to DocumentText. This takes the place
+''' of its engine for one browser and keeps the last HTML that the program set.
+''' </summary>
+Public Class HtmlCatcher
+    Inherits RealProxy
+
+    Public Html As String = ""
+    Private ReadOnly _owner As HtmlCatcher
+
+    Private Sub New(ByVal type As Type, ByVal owner As HtmlCatcher)
+        MyBase.New(type)
+        _owner = If(owner, Me)
+    End Sub
+
+    Public Shared Function Attach(ByVal browser As WebBrowser) As HtmlCatcher
+        Dim host As FieldInfo = GetType(WebBrowserBase).GetField("webHost", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim catcher As New HtmlCatcher(host.FieldType, Nothing)
+        host.SetValue(browser, catcher.GetTransparentProxy())
+        Return catcher
+    End Function
+
+    Public Overrides Function Invoke(ByVal msg As IMessage) As IMessage
+        Dim [call] As IMethodCallMessage = CType(msg, IMethodCallMessage)
+        Dim method As MethodInfo = CType([call].MethodBase, MethodInfo)
+        Dim ret As Object = Nothing
+        If method.Name = "set_OuterHTML" Then
+            _owner.Html = CStr([call].Args(0))
+        ElseIf method.ReturnType.IsInterface Then
+            ret = New HtmlCatcher(method.ReturnType, _owner).GetTransparentProxy()
+        ElseIf method.ReturnType.IsValueType AndAlso method.ReturnType IsNot GetType(Void) Then
+            ret = Activator.CreateInstance(method.ReturnType)
+        End If
+        Return New ReturnMessage(ret, Nothing, 0, [call].LogicalCallContext, [call])
+    End Function
+End Class
