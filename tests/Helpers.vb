@@ -23,6 +23,13 @@ Public MustInherit Class ProgramTest
         Environment.CurrentDirectory = Folder
     End Sub
 
+    ''' <summary>Opens the main window as My.MyApplication does, through its default instance.</summary>
+    Protected Shared Function StartMain() As bakates_guide.main
+        Dim f As bakates_guide.main = bakates_guide.My.MyProject.Forms.main
+        f.Show()
+        Return f
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
@@ -31,10 +38,16 @@ Public MustInherit Class ProgramTest
         Directory.Delete(Folder, True)
     End Sub
 
-    ''' <summary>Adds a live question to the copy of the database with plain SQL.</summary>
-    Protected Sub AddQuiz(ByVal id As Integer, ByVal typeId As Integer, ByVal rankId As Integer, ByVal body As String, ByVal kana As String, ByVal answer As String, Optional ByVal user As String = "someone")
+    ''' <summary>Opens the working folder's database as the program does.</summary>
+    Protected Shared Function Db() As Object
         Dim conn As New Finisar.SQLite.SQLiteConnection("Data Source=bakates_guide.db;New=False")
         conn.Open()
+        Return conn
+    End Function
+
+    ''' <summary>Adds a live question to the copy of the database with plain SQL.</summary>
+    Protected Sub AddQuiz(ByVal id As Integer, ByVal typeId As Integer, ByVal rankId As Integer, ByVal body As String, ByVal kana As String, ByVal answer As String, Optional ByVal user As String = "someone")
+        Dim conn = Db()
         For Each sql As String In {"INSERT INTO MASTER VALUES (@ID, @TYPE, @RANK, @ID, 0)",
                                    "INSERT INTO BODY VALUES (@ID, @BODY, '2026-01-01', '2026-01-01', @USER, 0)",
                                    "INSERT INTO KANA VALUES (@ID, @KANA, 0)", "INSERT INTO ANSWER VALUES (@ID, @ANSWER, 0)"}
@@ -52,14 +65,14 @@ Public MustInherit Class ProgramTest
         conn.Close()
     End Sub
 
-    ''' <summary>Reads one column of a query on the given connection of the program.</summary>
+    ''' <summary>Reads the column named V of a query on the given connection of the program.</summary>
     Protected Shared Function Query(ByVal conn As Object, ByVal sql As String) As List(Of String)
         Dim result As New List(Of String)
         Dim cmd = conn.CreateCommand()
         cmd.CommandText = sql
         Dim reader = cmd.ExecuteReader()
         While reader.Read()
-            result.Add(CStr(reader(0)))
+            result.Add(CStr(reader("V")))
         End While
         reader.Close()
         Return result
@@ -77,10 +90,10 @@ Public MustInherit Class ProgramTest
     ''' <summary>
     ''' Answers the next modal window of type T (a dialog or a message box) from inside its modal loop.
     ''' </summary>
-    Protected Shared Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+    Protected Shared Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal typeName As String = Nothing)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim shown = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                   Dim shown = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso (typeName Is Nothing OrElse f.GetType().Name = typeName))
                                    If shown IsNot Nothing Then
                                        timer.Stop()
                                        answer(shown)
