@@ -88,18 +88,27 @@ Public MustInherit Class ProgramTest
     End Sub
 
     ''' <summary>
-    ''' Answers the next modal window of type T (a dialog or a message box) from inside its modal loop.
+    ''' Runs open, which shows a modal window of type T (a dialog or a message box), and answers that
+    ''' window from inside its modal loop; a failure in answer closes the window and is thrown here.
     ''' </summary>
-    Protected Shared Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal typeName As String = Nothing)
+    Protected Shared Sub Modal(Of T As Form)(ByVal open As Action, ByVal answer As Action(Of T), Optional ByVal typeName As String = Nothing)
+        Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim shown = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso (typeName Is Nothing OrElse f.GetType().Name = typeName))
-                                   If shown IsNot Nothing Then
-                                       timer.Stop()
+                                   Dim shown = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible AndAlso (typeName Is Nothing OrElse f.GetType().Name = typeName))
+                                   If shown Is Nothing Then Return
+                                   timer.Stop()
+                                   Try
                                        answer(shown)
-                                   End If
+                                   Catch ex As Exception
+                                       failure = ex
+                                       shown.Close()
+                                   End Try
                                End Sub
         timer.Start()
+        open()
+        timer.Stop()
+        If failure IsNot Nothing Then Throw New Exception("in the modal window", failure)
     End Sub
 End Class
 
