@@ -114,7 +114,7 @@ Public Class inport_export
         prgProgress.Value = 0
         ' Written to a relative path and replaces any earlier file; lines are joined with no
         ' trailing newline, and no entries give an empty file.
-        FileIO.FileSystem.WriteAllText("bakates_guide.csv", String.Join(vbNewLine, ary.ToArray(GetType(String))), False)
+        FileIO.FileSystem.WriteAllText("bakates_guide.csv", String.Join(vbNewLine, CType(ary.ToArray(GetType(String)), String())), False)
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click

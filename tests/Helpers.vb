@@ -31,8 +31,16 @@ Public MustInherit Class ProgramTest
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
+        ' Windows are hidden and only the main window is disposed, so that the next test starts it anew:
+        ' under Mono, a disposed About, help or trans window (each recreated by ShowInTaskbar in its
+        ' Load) still gets messages that break a later test's modal loop.
+        HtmlCatcher.DetachAll()
+        Dim forms As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        forms.ForEach(Sub(f) f.Hide())
+        forms.OfType(Of bakates_guide.main)().ToList().ForEach(Sub(f) f.Dispose())
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
         Next
         Environment.CurrentDirectory = _home
         Directory.Delete(Folder, True)
@@ -89,25 +97,26 @@ Public MustInherit Class ProgramTest
 
     ''' <summary>
     ''' Runs open, which shows a modal window of type T (a dialog or a message box), and answers that
-    ''' window from inside its modal loop; a failure in answer closes the window and is thrown here.
+    ''' window from inside its modal loop once the loop is idle; a failure in answer closes the window
+    ''' and is thrown here.
     ''' </summary>
     Protected Shared Sub Modal(Of T As Form)(ByVal open As Action, ByVal answer As Action(Of T), Optional ByVal typeName As String = Nothing)
         Dim failure As Exception = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim shown = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible AndAlso (typeName Is Nothing OrElse f.GetType().Name = typeName))
-                                   If shown Is Nothing Then Return
-                                   timer.Stop()
-                                   Try
-                                       answer(shown)
-                                   Catch ex As Exception
-                                       failure = ex
-                                       shown.Close()
-                                   End Try
-                               End Sub
-        timer.Start()
+        Dim idle As EventHandler = Nothing
+        idle = Sub()
+                   Dim shown = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible AndAlso (typeName Is Nothing OrElse f.GetType().Name = typeName))
+                   If shown Is Nothing Then Return
+                   RemoveHandler Application.Idle, idle
+                   Try
+                       answer(shown)
+                   Catch ex As Exception
+                       failure = ex
+                       shown.Close()
+                   End Try
+               End Sub
+        AddHandler Application.Idle, idle
         open()
-        timer.Stop()
+        RemoveHandler Application.Idle, idle
         If failure IsNot Nothing Then Throw New Exception("in the modal window", failure)
     End Sub
 End Class
@@ -127,12 +136,23 @@ Public Class HtmlCatcher
         _owner = If(owner, Me)
     End Sub
 
+    Private Shared ReadOnly Host As FieldInfo = GetType(WebBrowserBase).GetField("webHost", BindingFlags.NonPublic Or BindingFlags.Instance)
+    Private Shared ReadOnly Engines As New Dictionary(Of WebBrowser, Object)
+
     Public Shared Function Attach(ByVal browser As WebBrowser) As HtmlCatcher
-        Dim host As FieldInfo = GetType(WebBrowserBase).GetField("webHost", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim catcher As New HtmlCatcher(host.FieldType, Nothing)
-        host.SetValue(browser, catcher.GetTransparentProxy())
+        Dim catcher As New HtmlCatcher(Host.FieldType, Nothing)
+        Engines(browser) = Host.GetValue(browser)
+        Host.SetValue(browser, catcher.GetTransparentProxy())
         Return catcher
     End Function
+
+    ''' <summary>Gives each browser its own engine back, so that it is disposed as usual.</summary>
+    Public Shared Sub DetachAll()
+        For Each pair In Engines
+            Host.SetValue(pair.Key, pair.Value)
+        Next
+        Engines.Clear()
+    End Sub
 
     Public Overrides Function Invoke(ByVal msg As IMessage) As IMessage
         Dim [call] As IMethodCallMessage = CType(msg, IMethodCallMessage)
