@@ -1,8 +1,8 @@
 Imports Finisar.SQLite
 Imports System.Collections.Specialized
 ''' <summary>
-''' Lists active quiz entries from the local database and exports them to a new spreadsheet and a
-''' CSV file.
+''' Lists active quiz entries from the local database, exports them to a new spreadsheet and a
+''' CSV file, and imports the entries of that CSV file.
 ''' </summary>
 Public Class inport_export
     '-- Variable region -------------------------------------------------------------------------
