@@ -48,6 +48,7 @@ Partial Class About
         Me.MinimizeBox = False
         Me.Name = "About"
         Me.ShowIcon = False
+        Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "About　バカテス教科書ガイド"
         Me.TopMost = True

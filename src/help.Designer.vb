@@ -42,6 +42,7 @@ Partial Class help
         Me.Controls.Add(Me.HelpWebBrowser)
         Me.Name = "help"
         Me.ShowIcon = False
+        Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "help"
         Me.ResumeLayout(False)

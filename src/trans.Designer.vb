@@ -73,6 +73,7 @@ Partial Class trans
         Me.MinimizeBox = False
         Me.Name = "trans"
         Me.ShowIcon = False
+        Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "透明度の設定"
         CType(Me.trcTransparency, System.ComponentModel.ISupportInitialize).EndInit()

@@ -31,13 +31,8 @@ Public MustInherit Class ProgramTest
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' Windows are hidden and only the main window is disposed, so that the next test starts it anew:
-        ' under Mono, a disposed About, help or trans window (each recreated by ShowInTaskbar in its
-        ' Load) still gets messages that break a later test's modal loop.
         HtmlCatcher.DetachAll()
-        Dim forms As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
-        forms.ForEach(Sub(f) f.Hide())
-        forms.OfType(Of bakates_guide.main)().ToList().ForEach(Sub(f) f.Dispose())
+        Application.OpenForms.Cast(Of Form).ToList().ForEach(Sub(f) f.Dispose())
         For i As Integer = 1 To 5
             Application.DoEvents()
             Threading.Thread.Sleep(10)
