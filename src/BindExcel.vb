@@ -160,6 +160,8 @@ Public Class BindExcel
 
         args(0) = value
         cell.GetType.InvokeMember("Value", Reflection.BindingFlags.SetProperty, Nothing, cell, args)
+        'Object解放
+        ReleaseObject(cell)
 
         ' Always True; a failed write surfaces as an exception instead.
         Return ret

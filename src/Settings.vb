@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class Settings
     Private _Position As System.Drawing.Point
-    Private _trans As Double
+    Private _trans As Double = 1
     Private _ToolChip As Boolean
     Private _fontsize As FontSizeList
     Private _WindowSize As System.Drawing.Size
@@ -118,15 +118,15 @@ Public Class Settings
         Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(Settings))
 
         ' Any failure, such as a missing file or bad XML, is swallowed and this default object is
-        ' returned: Trans 0, FontSize Small, MatchingMode PrefixMatching, SortMode AscendingOrder,
+        ' returned: Trans 1, FontSize Small, MatchingMode PrefixMatching, SortMode AscendingOrder,
         ' both flags False.
         Dim setting As New Settings
         Try
-            Dim fs As New System.IO.FileStream("Setting.xml", System.IO.FileMode.Open)
+            Using fs As New System.IO.FileStream("Setting.xml", System.IO.FileMode.Open)
 
-            setting = CType(serializer.Deserialize(fs), Settings)
+                setting = CType(serializer.Deserialize(fs), Settings)
 
-            fs.Close()
+            End Using
         Catch
         End Try
 

@@ -66,6 +66,7 @@ Public Class edit
     Private Sub setAutoComplete()
         Dim searchCmd As New SQLiteCommand
         Dim returnValue As Integer = 0
+        Dim dr As SQLiteDataReader = Nothing
 
         Try
             searchCmd = conn.CreateCommand()
@@ -123,13 +124,13 @@ Public Class edit
             sql &= "  BODY.BODY ASC "
 
             searchCmd.CommandText = sql
-            Dim dr As SQLiteDataReader = searchCmd.ExecuteReader()
+            dr = searchCmd.ExecuteReader()
             ' lstBody and aryQuiz are cleared and filled together so that a list index is also an
-            ' index into aryQuiz. Edit and delete depend on this.
+            ' index into aryQuiz. Edit and delete depend on this, so a row is listed only once its
+            ' quiz has been read.
             lstBody.Items.Clear()
             aryQuiz.Clear()
             While dr.Read()
-                lstBody.Items.Add(dr("BODY"))
                 Dim q As New Quiz(TypeList, RankList)
                 q.QuizID = CType(dr("QUIZ_ID"), Integer)
                 q.Body = CType(dr("BODY"), String)
@@ -142,12 +143,14 @@ Public Class edit
                 q.UpdateDate = CType(dr("UPDATE_DATE"), Date)
                 q.UpdateUser = CType(dr("UPDATE_USER_ID"), String)
                 aryQuiz.Add(q)
+                lstBody.Items.Add(dr("BODY"))
             End While
-            dr.Close()
         Catch se As SQLiteException
             System.Console.WriteLine(se.ToString())
         Catch ex As Exception
             System.Console.WriteLine(ex.ToString())
+        Finally
+            If dr IsNot Nothing Then dr.Close()
         End Try
     End Sub
 
@@ -297,5 +300,9 @@ Public Class edit
         Catch ex As Exception
             System.Console.WriteLine(ex.StackTrace)
         End Try
+    End Sub
+
+    Private Sub edit_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        conn.Close()
     End Sub
 End Class

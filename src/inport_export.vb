@@ -64,67 +64,77 @@ Public Class inport_export
         '-----------------------------------------------------
         ' EXCEL起動
         '-----------------------------------------------------
-        objApp = excel.GetExcelApp()
-        ' Each object comes from the one before it: application, workbooks, new workbook, sheets,
-        ' then sheet 1.
-        objBooks = excel.GetWorkbooks(objApp)
-        objBook = excel.NewExcelFile(objBooks)
-        objSheets = excel.GetWorkSheets(objBook)
-        objSheet = excel.GetSheet(objSheets, 1)
-        '-----------------------------------------------------
-        ' プログレスバー/件数範囲設定
-        '-----------------------------------------------------
-        prgProgress.Maximum = aryExport.Count
-        ' Headers go at position 1 and entries at row + 2, so the first entry (row 0) lands at 2,
-        ' just below them.
-        excel.WriteCellValue(objSheet, 1, row + 1, "ID")
-        excel.WriteCellValue(objSheet, 2, row + 1, "PrintSeq")
-        excel.WriteCellValue(objSheet, 3, row + 1, "Type")
-        excel.WriteCellValue(objSheet, 4, row + 1, "Rank")
-        excel.WriteCellValue(objSheet, 5, row + 1, "Body")
-        excel.WriteCellValue(objSheet, 6, row + 1, "Kana")
-        excel.WriteCellValue(objSheet, 7, row + 1, "Answer")
-        For Each id As idset In aryExport
-            line = ""
+        Try
+            objApp = excel.GetExcelApp()
+            ' Each object comes from the one before it: application, workbooks, new workbook, sheets,
+            ' then sheet 1.
+            objBooks = excel.GetWorkbooks(objApp)
+            objBook = excel.NewExcelFile(objBooks)
+            objSheets = excel.GetWorkSheets(objBook)
+            objSheet = excel.GetSheet(objSheets, 1)
             '-----------------------------------------------------
-            ' EXCEL書き込み
+            ' プログレスバー/件数範囲設定
             '-----------------------------------------------------
-            excel.WriteCellValue(objSheet, 1, row + 2, id.ID)
-            excel.WriteCellValue(objSheet, 2, row + 2, id.PrintSeq)
-            excel.WriteCellValue(objSheet, 3, row + 2, id.Type)
-            excel.WriteCellValue(objSheet, 4, row + 2, id.Rank)
-            excel.WriteCellValue(objSheet, 5, row + 2, id.Body)
-            excel.WriteCellValue(objSheet, 6, row + 2, id.Kana)
-            excel.WriteCellValue(objSheet, 7, row + 2, id.Answer)
+            prgProgress.Maximum = aryExport.Count
+            ' Headers go at position 1 and entries at row + 2, so the first entry (row 0) lands at 2,
+            ' just below them.
+            excel.WriteCellValue(objSheet, 1, row + 1, "ID")
+            excel.WriteCellValue(objSheet, 2, row + 1, "PrintSeq")
+            excel.WriteCellValue(objSheet, 3, row + 1, "Type")
+            excel.WriteCellValue(objSheet, 4, row + 1, "Rank")
+            excel.WriteCellValue(objSheet, 5, row + 1, "Body")
+            excel.WriteCellValue(objSheet, 6, row + 1, "Kana")
+            excel.WriteCellValue(objSheet, 7, row + 1, "Answer")
+            For Each id As idset In aryExport
+                line = ""
+                '-----------------------------------------------------
+                ' EXCEL書き込み
+                '-----------------------------------------------------
+                excel.WriteCellValue(objSheet, 1, row + 2, id.ID)
+                excel.WriteCellValue(objSheet, 2, row + 2, id.PrintSeq)
+                excel.WriteCellValue(objSheet, 3, row + 2, id.Type)
+                excel.WriteCellValue(objSheet, 4, row + 2, id.Rank)
+                excel.WriteCellValue(objSheet, 5, row + 2, id.Body)
+                excel.WriteCellValue(objSheet, 6, row + 2, id.Kana)
+                excel.WriteCellValue(objSheet, 7, row + 2, id.Answer)
 
-            '-----------------------------------------------------
-            ' CSV作成
-            '-----------------------------------------------------
-            prgProgress.Value = row
-            SolmeTix.Common.Subroutine.Wait(1)
-            ' The CSV columns are Type, Rank, Body, Kana and Answer, and only Type is unquoted; ID
-            ' and PrintSeq appear only in the spreadsheet.
-            line = id.Type & ",""" & id.Rank & """,""" & id.Body & """,""" & id.Kana & """,""" & id.Answer & """"
-            ary.Add(line)
-            row += 1
-        Next
-        ' Shown only after every cell has been written.
-        excel.ShowExcelFile(objApp)
-        Me.Enabled = True
-        prgProgress.Value = 0
-        ' Written to a relative path and replaces any earlier file; lines are joined with no
-        ' trailing newline, and no entries give an empty file.
-        FileIO.FileSystem.WriteAllText("bakates_guide.csv", String.Join(vbNewLine, CType(ary.ToArray(GetType(String)), String())), False)
+                '-----------------------------------------------------
+                ' CSV作成
+                '-----------------------------------------------------
+                prgProgress.Value = row
+                SolmeTix.Common.Subroutine.Wait(1)
+                ' The CSV columns are Type, Rank, Body, Kana and Answer, and only Type is unquoted; ID
+                ' and PrintSeq appear only in the spreadsheet.
+                line = id.Type & ",""" & id.Rank.Replace("""", """""") & """,""" & id.Body.Replace("""", """""") & """,""" & id.Kana.Replace("""", """""") & """,""" & id.Answer.Replace("""", """""") & """"
+                ary.Add(line)
+                row += 1
+            Next
+            ' Shown only after every cell has been written.
+            excel.ShowExcelFile(objApp)
+            ' Written to a relative path and replaces any earlier file; lines are joined with no
+            ' trailing newline, and no entries give an empty file.
+            FileIO.FileSystem.WriteAllText("bakates_guide.csv", String.Join(vbNewLine, CType(ary.ToArray(GetType(String)), String())), False)
+        Catch ex As Exception
+            MsgBox("エクスポートできませんでした。" & vbNewLine & ex.GetBaseException().Message, MsgBoxStyle.Exclamation)
+        Finally
+            Me.Enabled = True
+            prgProgress.Value = 0
+        End Try
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
-        Import()
+        Try
+            Import()
+        Catch ex As Exception
+            MsgBox("インポートできませんでした。" & vbNewLine & ex.GetBaseException().Message, MsgBoxStyle.Exclamation)
+        End Try
         setList()
     End Sub
 
     '-- Functions -------------------------------------------------------------------------------
     Private Sub Export()
         Dim command As New SQLiteCommand
+        Dim reader As SQLiteDataReader = Nothing
 
         Try
             command = conn.CreateCommand()
@@ -177,7 +187,7 @@ Public Class inport_export
             sqlstr += " ,BODY.BODY ASC "
             command.CommandText = sqlstr
             command.Parameters.AddWithValue("@USERID", Userid)
-            Dim reader As SQLiteDataReader = command.ExecuteReader()
+            reader = command.ExecuteReader()
             '-----------------------------------------------------
             ' List作成
             '-----------------------------------------------------
@@ -206,12 +216,14 @@ Public Class inport_export
                 id.Rank = reader("RANK_NAME")
                 aryExport.Add(id)
             End While
-            reader.Close()
 
         Catch ex As Exception
-            ' Failures are only logged to the console, and entries read before the failure stay in
-            ' the list.
+            ' Entries read before the failure stay in the list, and the user is told that it is
+            ' not whole.
             Console.WriteLine(ex.StackTrace)
+            MsgBox("問題データを全部は読み込めませんでした。" & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Sub
 
@@ -246,6 +258,7 @@ Public Class inport_export
         End While
 
         excel.QuitApp(app)
+        excel.ReleaseObject(sheet)
         excel.ReleaseObject(sheets)
         excel.ReleaseObject(book)
         excel.ReleaseObject(books)
@@ -256,11 +269,13 @@ Public Class inport_export
         ' Runs only if an export has started the application.
         If IsNothing(objApp) = False Then
             excel.QuitApp(objApp)
+            excel.ReleaseObject(objSheet)
             excel.ReleaseObject(objSheets)
             excel.ReleaseObject(objBook)
             excel.ReleaseObject(objBooks)
             excel.ReleaseObject(objApp)
         End If
+        conn.Close()
     End Sub
 
     Private Sub inport_export_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -442,7 +442,7 @@ Public Class main
             ' A value outside the three sizes is stored as Medium.
             Case Else
                 Me.fontsize = Settings.FontSizeList.Medium '← Default setting
-                Me.SizeSmallTSMI.Checked = True '← Default setting
+                Me.SizeMediumTSMI.Checked = True '← Default setting
         End Select
 
         Me.setLayout()
@@ -524,6 +524,7 @@ Public Class main
         Dim cmdMem As New SQLiteCommand
         Dim strSQL As String
         Dim idx As Integer = 0
+        Dim reader As SQLiteDataReader = Nothing
 
         Try
 
@@ -572,7 +573,7 @@ Public Class main
             strSQL = strSQL & " ,ANSWER.ANSWER "
             cmd.CommandText = strSQL
 
-            Dim reader As SQLiteDataReader = cmd.ExecuteReader()
+            reader = cmd.ExecuteReader()
 
             ' Delete All Data
             cmdMem.CommandText = "DELETE FROM TEMPORARY"
@@ -611,10 +612,11 @@ Public Class main
 
             End While
 
-            reader.Close()
-
         Catch e As Exception
             Console.WriteLine(e.StackTrace)
+        Finally
+            ' Closed on failure too, or the open read would keep the database file locked.
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
 

@@ -80,6 +80,20 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub EachListedQuestionOpensItselfWhenARowCannotBeRead()
+        AddQuiz(1, 1, 1, "あの問題", "あ", "一")
+        AddQuiz(2, 1, 1, "いの問題", "い", "二")
+        Query(Db(), "UPDATE MASTER SET PRINT_SEQ = NULL WHERE QUIZ_ID = 2")
+        InEditor(StartMain(), Sub(ed)
+                                  ed.lstBody.SelectedIndex = ed.lstBody.Items.Count - 1
+                                  Modal(Of edit_input)(Sub() ed.btnEdit.PerformClick(), Sub(inp)
+                                                                                            Assert.Equal(ed.lstBody.SelectedItem, inp.txtBody.Text)
+                                                                                            inp.btnCancel.PerformClick()
+                                                                                        End Sub)
+                              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DeleteAsksThenMarksAndClosingPurges()
         AddQuiz(1, 1, 1, "消す問題", "けす", "一")
         AddQuiz(2, 1, 1, "残す問題", "のこす", "二")

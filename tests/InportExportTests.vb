@@ -53,6 +53,29 @@ Public Class InportExportTests
     End Sub
 
     <Fact>
+    Public Sub ExportWithoutTheSpreadsheetProgramSaysSoAndGivesTheScreenBack()
+        Dim dll As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Excel.dll")
+        Dim told As Boolean = False
+        Dim usable As Boolean = False
+        IO.File.Move(dll, dll & ".away")
+        Try
+            InScreen(Sub(s)
+                         Record.Exception(Sub() Modal(Of Form)(Sub() s.btnExport.PerformClick(), Sub(mb)
+                                                                                                    told = True
+                                                                                                    mb.DialogResult = DialogResult.OK
+                                                                                                End Sub, "MessageBoxForm"))
+                         usable = s.Enabled
+                         ' A window left disabled could not be closed, and the test would hang.
+                         s.Enabled = True
+                     End Sub)
+        Finally
+            IO.File.Move(dll & ".away", dll)
+        End Try
+        Assert.True(told)
+        Assert.True(usable)
+    End Sub
+
+    <Fact>
     Public Sub ImportAddsTheExportedQuestionsOfLiveTypesAndRanks()
         AddQuiz(1, 3, 2, "問一", "といち", "答一")
         InScreen(Sub(s)

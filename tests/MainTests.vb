@@ -14,6 +14,12 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub StartsOpaqueWithoutSettingsFile()
+        IO.File.Delete("Setting.xml")
+        Assert.Equal(1.0, StartMain().Opacity)
+    End Sub
+
+    <Fact>
     Public Sub ChoosingTypeAndRankCopiesTheirQuestions()
         AddQuiz(1, 1, 1, "国語の初級", "こくご", "一")
         AddQuiz(2, 2, 3, "数学の上級", "すうがく", "二")

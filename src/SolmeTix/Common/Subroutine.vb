@@ -1,7 +1,7 @@
 Namespace SolmeTix.Common
 
     Public Class Subroutine
-        Declare Function timeGetTime Lib "winmm.dll" () As Long
+        Declare Function timeGetTime Lib "winmm.dll" () As UInteger
 
         ''' <summary>
         ''' Busy-waits waittime milliseconds while pumping messages, so other event handlers can run
