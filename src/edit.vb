@@ -64,8 +64,7 @@ Public Class edit
     End Sub
 
     Private Sub setAutoComplete()
-        Dim searchCmd As New SQLiteCommand
-        Dim returnValue As Integer = 0
+        Dim searchCmd As SQLiteCommand
         Dim dr As SQLiteDataReader = Nothing
 
         Try
@@ -257,8 +256,7 @@ Public Class edit
     ''' failure rolls back all four. TYPE and RANK rows are left in place.
     ''' </summary>
     Private Sub edit_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim insertCmd As New SQLiteCommand
-        Dim returnValue As Integer = 0
+        Dim insertCmd As SQLiteCommand
         Dim aryTables As New ArrayList
         ' The spaces around each name keep the concatenated SQL valid.
         aryTables.Add("  MASTER ")

@@ -56,7 +56,6 @@ Public Class inport_export
         ' Disabled during the export so the buttons and checkboxes can't start a reload or a
         ' second export partway through.
         Me.Enabled = False
-        Dim aryCsv(aryExport.Count) As idset
         Dim row As Integer = 0
         Dim ary As New ArrayList
         Dim line As String
@@ -133,7 +132,7 @@ Public Class inport_export
 
     '-- Functions -------------------------------------------------------------------------------
     Private Sub Export()
-        Dim command As New SQLiteCommand
+        Dim command As SQLiteCommand
         Dim reader As SQLiteDataReader = Nothing
 
         Try
@@ -193,18 +192,7 @@ Public Class inport_export
             '-----------------------------------------------------
             aryExport.Clear()
             While reader.Read()
-                Dim quizid As String
-                Dim body As String
-                Dim orig As String
-                Dim kana As String
-                Dim answer As String
                 Dim id As idset
-                '-- 処理 ----------------------------------------
-                quizid = reader("QUIZ_ID")
-                body = reader("BODY")
-                orig = reader("BODY")
-                kana = reader("KANA")
-                answer = reader("ANSWER")
                 '-- クイズ情報 ----------------------------------
                 id = New idset
                 id.ID = reader("QUIZ_ID")

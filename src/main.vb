@@ -92,9 +92,7 @@ Public Class main
 
         '======================================================================
 
-        Dim cmd As New SQLiteCommand
-        Dim idx As Integer = 0
-        Dim hasList As New AutoCompleteStringCollection
+        Dim cmd As SQLiteCommand
 
         Try
 
@@ -212,7 +210,7 @@ Public Class main
 
         ' Builds the result page from TEMPORARY only. That table is refilled from the file
         ' database by chgMemoryDB, when the type or rank changes and after the editor closes.
-        Dim cmdMem As New SQLiteCommand
+        Dim cmdMem As SQLiteCommand
         Dim strSQL As String
 
         Try
@@ -520,10 +518,9 @@ Public Class main
     ''' change replaces the whole contents.
     ''' </summary>
     Private Sub chgMemoryDB()
-        Dim cmd As New SQLiteCommand
-        Dim cmdMem As New SQLiteCommand
+        Dim cmd As SQLiteCommand
+        Dim cmdMem As SQLiteCommand
         Dim strSQL As String
-        Dim idx As Integer = 0
         Dim reader As SQLiteDataReader = Nothing
 
         Try
@@ -640,7 +637,7 @@ Public Class main
 
     Private Sub initializeMemoryDB()
 
-        Dim cmdMem As New SQLiteCommand
+        Dim cmdMem As SQLiteCommand
         Dim strSQL As String
 
         Try

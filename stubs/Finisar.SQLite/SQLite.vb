@@ -52,10 +52,6 @@ Namespace Finisar.SQLite
     Public Class SQLiteCommand
         Private ReadOnly _cmd As Native.SqliteCommand
 
-        Public Sub New()
-            _cmd = New Native.SqliteCommand()
-        End Sub
-
         Friend Sub New(ByVal cmd As Native.SqliteCommand)
             _cmd = cmd
         End Sub
