@@ -27,8 +27,8 @@ Partial Class edit
         Me.cboRank = New System.Windows.Forms.ComboBox
         Me.lstBody = New System.Windows.Forms.ListBox
         Me.btnSearch = New System.Windows.Forms.Button
-        Me.cboBubun = New System.Windows.Forms.RadioButton
-        Me.cboMae = New System.Windows.Forms.RadioButton
+        Me.radBubun = New System.Windows.Forms.RadioButton
+        Me.radMae = New System.Windows.Forms.RadioButton
         Me.btnClose = New System.Windows.Forms.Button
         Me.btnNew = New System.Windows.Forms.Button
         Me.btnEdit = New System.Windows.Forms.Button
@@ -85,28 +85,28 @@ Partial Class edit
         Me.btnSearch.Text = "検索"
         Me.btnSearch.UseVisualStyleBackColor = True
         '
-        'cboBubun
+        'radBubun
         '
-        Me.cboBubun.AutoSize = True
-        Me.cboBubun.Location = New System.Drawing.Point(343, 13)
-        Me.cboBubun.Name = "cboBubun"
-        Me.cboBubun.Size = New System.Drawing.Size(71, 16)
-        Me.cboBubun.TabIndex = 15
-        Me.cboBubun.TabStop = True
-        Me.cboBubun.Text = "部分一致"
-        Me.cboBubun.UseVisualStyleBackColor = True
+        Me.radBubun.AutoSize = True
+        Me.radBubun.Location = New System.Drawing.Point(343, 13)
+        Me.radBubun.Name = "radBubun"
+        Me.radBubun.Size = New System.Drawing.Size(71, 16)
+        Me.radBubun.TabIndex = 15
+        Me.radBubun.TabStop = True
+        Me.radBubun.Text = "部分一致"
+        Me.radBubun.UseVisualStyleBackColor = True
         '
-        'cboMae
+        'radMae
         '
-        Me.cboMae.AutoSize = True
-        Me.cboMae.Checked = True
-        Me.cboMae.Location = New System.Drawing.Point(266, 13)
-        Me.cboMae.Name = "cboMae"
-        Me.cboMae.Size = New System.Drawing.Size(71, 16)
-        Me.cboMae.TabIndex = 14
-        Me.cboMae.TabStop = True
-        Me.cboMae.Text = "前方一致"
-        Me.cboMae.UseVisualStyleBackColor = True
+        Me.radMae.AutoSize = True
+        Me.radMae.Checked = True
+        Me.radMae.Location = New System.Drawing.Point(266, 13)
+        Me.radMae.Name = "radMae"
+        Me.radMae.Size = New System.Drawing.Size(71, 16)
+        Me.radMae.TabIndex = 14
+        Me.radMae.TabStop = True
+        Me.radMae.Text = "前方一致"
+        Me.radMae.UseVisualStyleBackColor = True
         '
         'btnClose
         '
@@ -157,8 +157,8 @@ Partial Class edit
         Me.Controls.Add(Me.btnEdit)
         Me.Controls.Add(Me.btnNew)
         Me.Controls.Add(Me.btnClose)
-        Me.Controls.Add(Me.cboBubun)
-        Me.Controls.Add(Me.cboMae)
+        Me.Controls.Add(Me.radBubun)
+        Me.Controls.Add(Me.radMae)
         Me.Controls.Add(Me.btnSearch)
         Me.Controls.Add(Me.lstBody)
         Me.Controls.Add(Me.txtKana)
@@ -177,8 +177,8 @@ Partial Class edit
     Friend WithEvents cboRank As System.Windows.Forms.ComboBox
     Friend WithEvents lstBody As System.Windows.Forms.ListBox
     Friend WithEvents btnSearch As System.Windows.Forms.Button
-    Friend WithEvents cboBubun As System.Windows.Forms.RadioButton
-    Friend WithEvents cboMae As System.Windows.Forms.RadioButton
+    Friend WithEvents radBubun As System.Windows.Forms.RadioButton
+    Friend WithEvents radMae As System.Windows.Forms.RadioButton
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents btnNew As System.Windows.Forms.Button
     Friend WithEvents btnEdit As System.Windows.Forms.Button

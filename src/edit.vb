@@ -106,9 +106,9 @@ Public Class edit
             sql &= "  AND RANK.RANK_NAME = '" & Replace(CStr(cboRank.SelectedItem), "'", "''") & "' "
             ' Only quotes are escaped, so a typed % or _ still acts as a LIKE wildcard. Empty text
             ' matches every reading. If neither option is checked, no reading filter is applied.
-            If (cboMae.Checked) Then
+            If (radMae.Checked) Then
                 sql &= "  AND KANA.KANA LIKE '" & Replace(txtKana.Text, "'", "''") & "%' "
-            ElseIf (cboBubun.Checked) Then
+            ElseIf (radBubun.Checked) Then
                 sql &= "  AND KANA.KANA LIKE '%" & Replace(txtKana.Text, "'", "''") & "%' "
             End If
             ' The joins can produce more than one row per quiz, and grouping collapses them.
@@ -169,7 +169,7 @@ Public Class edit
         Me.Close()
     End Sub
 
-    Private Sub cboNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
+    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         newQuiz()
     End Sub
 
@@ -213,29 +213,29 @@ Public Class edit
     End Sub
 
     Private Sub openEditInput(ByVal q As Quiz)
-        Dim edit As New edit_input
-        edit.QuizData = q
-        edit.RankList = RankList
-        edit.TypeList = TypeList
-        edit.Userid = Userid
+        Dim input As New edit_input
+        input.QuizData = q
+        input.RankList = RankList
+        input.TypeList = TypeList
+        input.Userid = Userid
         ' The list is reloaded only when the dialog returns OK, so a cancelled edit leaves it as
         ' it was.
-        If (edit.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+        If (input.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             setAutoComplete()
         End If
-        edit.Dispose()
+        input.Dispose()
     End Sub
 
     Private Sub deleteEditInput(ByVal q As Quiz)
-        Dim edit As New edit_input
-        edit.QuizData = q
-        edit.RankList = RankList
-        edit.TypeList = TypeList
-        edit.Userid = Userid
+        Dim input As New edit_input
+        input.QuizData = q
+        input.RankList = RankList
+        input.TypeList = TypeList
+        input.Userid = Userid
         ' Runs the dialog's delete without showing the dialog, then reloads the list.
-        edit.deleteQuiz()
+        input.deleteQuiz()
         setAutoComplete()
-        edit.Dispose()
+        input.Dispose()
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -256,7 +256,7 @@ Public Class edit
     ''' failure rolls back all four. TYPE and RANK rows are left in place.
     ''' </summary>
     Private Sub edit_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim insertCmd As SQLiteCommand
+        Dim deleteCmd As SQLiteCommand
         Dim aryTables As New ArrayList
         ' The spaces around each name keep the concatenated SQL valid.
         aryTables.Add("  MASTER ")
@@ -270,7 +270,7 @@ Public Class edit
             Dim tr As SQLiteTransaction = conn.BeginTransaction()
             Dim sql As String
             Dim t As String
-            insertCmd = conn.CreateCommand()
+            deleteCmd = conn.CreateCommand()
             Try
                 For Each t In aryTables
                     sql = ""
@@ -279,8 +279,8 @@ Public Class edit
                     sql &= "WHERE "
                     sql &= "  DELETE_FLAG = 1 "
 
-                    insertCmd.CommandText = sql
-                    insertCmd.ExecuteNonQuery()
+                    deleteCmd.CommandText = sql
+                    deleteCmd.ExecuteNonQuery()
                 Next
                 tr.Commit()
                 System.Console.WriteLine("Commitしました")

@@ -315,7 +315,7 @@ Public Class main
         Me.Close()
 
     End Sub
-    Private Sub STW_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' 設定
         Dim setting As Settings = New Settings
@@ -407,12 +407,12 @@ Public Class main
         Dim tsmi As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         ' This dispatches on the designer Name, so renaming these menu items means no branch
         ' matches and the size stays unchanged.
-        Dim tmensize As String = tsmi.Name
-        If tmensize = "SizeSmallTSMI" Then
+        Dim menuName As String = tsmi.Name
+        If menuName = "SizeSmallTSMI" Then
             Me.setFontSize(Settings.FontSizeList.Small)
-        ElseIf tmensize = "SizeMediumTSMI" Then
+        ElseIf menuName = "SizeMediumTSMI" Then
             Me.setFontSize(Settings.FontSizeList.Medium)
-        ElseIf tmensize = "SizeLargeTSMI" Then
+        ElseIf menuName = "SizeLargeTSMI" Then
             Me.setFontSize(Settings.FontSizeList.Large)
         End If
 
@@ -449,9 +449,9 @@ Public Class main
     End Sub
 
     '透明度
-    Public Sub setSukesuke(ByVal intPercent As Double)
+    Public Sub setSukesuke(ByVal pOpacity As Double)
 
-        Me.sukesuke = intPercent
+        Me.sukesuke = pOpacity
         ' Form.Opacity takes 0.0 to 1.0. The value is kept in sukesuke so it can be saved on
         ' close.
         Me.Opacity = Me.sukesuke

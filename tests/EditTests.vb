@@ -24,7 +24,7 @@ Public Class EditTests
                                   Assert.Equal({"かんじの問題", "じかんの問題"}, Listed(ed))
                                   ed.txtKana.Text = "かん"
                                   Assert.Equal({"かんじの問題"}, Listed(ed))
-                                  ed.cboBubun.Checked = True
+                                  ed.radBubun.Checked = True
                                   ed.btnSearch.PerformClick()
                                   Assert.Equal({"かんじの問題", "じかんの問題"}, Listed(ed))
                                   ed.txtKana.Text = ""
