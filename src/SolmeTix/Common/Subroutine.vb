@@ -21,8 +21,8 @@ Namespace SolmeTix.Common
         '****************************
         '小数点以下を任意の位置で切り上げする関数
         '
-        '参数１：切り上げしたい数値
-        '参数２：小数点以下の桁数
+        '引数１：切り上げしたい数値
+        '引数２：小数点以下の桁数
         Public Shared Function ToRoundUp(ByVal dValue As Double, _
             ByVal iDigits As Integer _
         ) As Double
@@ -39,8 +39,8 @@ Namespace SolmeTix.Common
         '****************************
         '小数点以下を任意の位置で切り捨てする関数
         ' 
-        '参数１：切り捨てしたい数値
-        '参数２：小数点以下の桁数
+        '引数１：切り捨てしたい数値
+        '引数２：小数点以下の桁数
         Public Shared Function ToRoundDown(ByVal dValue As Double, _
             ByVal iDigits As Integer _
         ) As Double
